@@ -59,6 +59,11 @@ Public Class Common
                     End If
                 Next
 
+            Else
+                ' copy only the listed fields
+                For Each colName As String In columnsToInclude
+                    destBo.CurrentRow(colName) = sourceBo.CurrentRow(colName)
+                Next
             End If
 
         End If

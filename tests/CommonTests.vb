@@ -31,6 +31,13 @@ Public Class CommonTests
     End Sub
 
     <Fact>
+    Public Sub CopyBoFieldsCopiesOnlyListedColumns()
+        Dim dest = MakeBo("1", "old", "0")
+        Common.CopyBoFields(MakeBo("2", "new", "5"), dest, {"Amount"}, {})
+        Assert.Equal("1|old|5", RowText(dest))
+    End Sub
+
+    <Fact>
     Public Sub CopyToFormFieldsAddsNewRecord()
         Dim dest = MakeBo("1", "old", "0")
         Using form As New BaseForm With {.PrimaryBusinessObject = dest}
